@@ -1,0 +1,80 @@
+Public Class Form1
+
+#Region " Windows Form Designer generated code "
+
+    Public Shared Sub Main()
+        Application.Run(My.Forms.Form1)
+    End Sub
+
+#End Region
+
+    Private Sub mnuCapturarImagem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCapturarImagem.Click
+
+        atualizaImagem(obtemImagem)
+
+    End Sub
+
+    Private Sub atualizaImagem(ByVal nomeArquivo As String)
+
+        ' Nothing means the dialog was cancelled, so the current picture stays and no Bitmap is
+        ' built from a missing path.
+        If nomeArquivo Is Nothing Then Return
+
+        picImagem.Image = New Bitmap(nomeArquivo)
+
+    End Sub
+
+    ''' <summary>
+    ''' Returns the path of the captured still, or Nothing unless the camera dialog ended with OK.
+    ''' </summary>
+    Private Function obtemImagem() As String
+
+        Dim imagemCapturada As Microsoft.WindowsMobile.Forms.CameraCaptureDialog
+        Dim tituloArquivo As String = Nothing
+
+        imagemCapturada = New Microsoft.WindowsMobile.Forms.CameraCaptureDialog
+        imagemCapturada.Mode = Microsoft.WindowsMobile.Forms.CameraCaptureMode.Still
+        imagemCapturada.StillQuality = Microsoft.WindowsMobile.Forms.CameraCaptureStillQuality.High
+        imagemCapturada.Resolution = New Size(640, 480)
+        If imagemCapturada.ShowDialog = DialogResult.OK Then tituloArquivo = imagemCapturada.FileName
+
+        Me.Show()
+        ' The file name has already been copied, so the dialog can be released here.
+        imagemCapturada.Dispose()
+
+        Return tituloArquivo
+
+    End Function
+
+    Private Sub mnuCarregarImagem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCarregarImagem.Click
+
+        atualizaImagem(carregaImagem)
+
+    End Sub
+
+    ''' <summary>
+    ''' Returns the chosen picture's path, or Nothing unless the picker ended with OK.
+    ''' </summary>
+    Private Function carregaImagem() As String
+
+        Dim selecionarImagem As Microsoft.WindowsMobile.Forms.SelectPictureDialog
+        Dim tituloArquivo As String = Nothing
+
+        selecionarImagem = New Microsoft.WindowsMobile.Forms.SelectPictureDialog
+
+        If selecionarImagem.ShowDialog = DialogResult.OK Then tituloArquivo = selecionarImagem.FileName
+
+        Me.Show()
+        selecionarImagem.Dispose()
+
+        Return tituloArquivo
+
+    End Function
+
+    Private Sub mnuSair_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSair.Click
+
+        Application.Exit()
+
+    End Sub
+
+End Class
