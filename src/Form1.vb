@@ -20,7 +20,9 @@ Public Class Form1
         ' built from a missing path.
         If nomeArquivo Is Nothing Then Return
 
+        Dim imagemAnterior As Image = picImagem.Image
         picImagem.Image = New Bitmap(nomeArquivo)
+        If imagemAnterior IsNot Nothing Then imagemAnterior.Dispose()
 
     End Sub
 
