@@ -32,19 +32,19 @@ Public Class Form1
     Private Function obtemImagem() As String
 
         Dim imagemCapturada As Microsoft.WindowsMobile.Forms.CameraCaptureDialog
-        Dim tituloArquivo As String = Nothing
+        Dim nomeArquivo As String = Nothing
 
         imagemCapturada = New Microsoft.WindowsMobile.Forms.CameraCaptureDialog
         imagemCapturada.Mode = Microsoft.WindowsMobile.Forms.CameraCaptureMode.Still
         imagemCapturada.StillQuality = Microsoft.WindowsMobile.Forms.CameraCaptureStillQuality.High
         imagemCapturada.Resolution = New Size(640, 480)
-        If imagemCapturada.ShowDialog = DialogResult.OK Then tituloArquivo = imagemCapturada.FileName
+        If imagemCapturada.ShowDialog = DialogResult.OK Then nomeArquivo = imagemCapturada.FileName
 
         Me.Show()
         ' The file name has already been copied, so the dialog can be released here.
         imagemCapturada.Dispose()
 
-        Return tituloArquivo
+        Return nomeArquivo
 
     End Function
 
@@ -60,16 +60,16 @@ Public Class Form1
     Private Function carregaImagem() As String
 
         Dim selecionarImagem As Microsoft.WindowsMobile.Forms.SelectPictureDialog
-        Dim tituloArquivo As String = Nothing
+        Dim nomeArquivo As String = Nothing
 
         selecionarImagem = New Microsoft.WindowsMobile.Forms.SelectPictureDialog
 
-        If selecionarImagem.ShowDialog = DialogResult.OK Then tituloArquivo = selecionarImagem.FileName
+        If selecionarImagem.ShowDialog = DialogResult.OK Then nomeArquivo = selecionarImagem.FileName
 
         Me.Show()
         selecionarImagem.Dispose()
 
-        Return tituloArquivo
+        Return nomeArquivo
 
     End Function
 
