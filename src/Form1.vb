@@ -31,18 +31,18 @@ Public Class Form1
     ''' </summary>
     Private Function obtemImagem() As String
 
-        Dim imagemCapturada As Microsoft.WindowsMobile.Forms.CameraCaptureDialog
+        Dim capturarImagem As Microsoft.WindowsMobile.Forms.CameraCaptureDialog
         Dim nomeArquivo As String = Nothing
 
-        imagemCapturada = New Microsoft.WindowsMobile.Forms.CameraCaptureDialog
-        imagemCapturada.Mode = Microsoft.WindowsMobile.Forms.CameraCaptureMode.Still
-        imagemCapturada.StillQuality = Microsoft.WindowsMobile.Forms.CameraCaptureStillQuality.High
-        imagemCapturada.Resolution = New Size(640, 480)
-        If imagemCapturada.ShowDialog = DialogResult.OK Then nomeArquivo = imagemCapturada.FileName
+        capturarImagem = New Microsoft.WindowsMobile.Forms.CameraCaptureDialog
+        capturarImagem.Mode = Microsoft.WindowsMobile.Forms.CameraCaptureMode.Still
+        capturarImagem.StillQuality = Microsoft.WindowsMobile.Forms.CameraCaptureStillQuality.High
+        capturarImagem.Resolution = New Size(640, 480)
+        If capturarImagem.ShowDialog = DialogResult.OK Then nomeArquivo = capturarImagem.FileName
 
         Me.Show()
         ' The file name has already been copied, so the dialog can be released here.
-        imagemCapturada.Dispose()
+        capturarImagem.Dispose()
 
         Return nomeArquivo
 
